@@ -782,6 +782,7 @@ Public Class emr_familyhistory_aspx
         ctrl.CellPadding = 0
         ctrl.AutoGenerateColumns = False
         __BuildControl__control10(ctrl.Columns)
+        AddHandler ctrl.RowCommand, Sub(sender As Object, e As GridViewCommandEventArgs) rptDicease_ItemCommand(rptDicease, New RepeaterCommandEventArgs(CType(ctrl.NamingContainer, RepeaterItem), e.CommandSource, e))
         Return ctrl
     End Function
 
