@@ -775,6 +775,7 @@ Public Class EMR_FamilyHistory
 
                 If hidMode.Value = "" Then
                     If objBLL.Create(objFdh) Then
+                        hidMode.Value = "Edit"
                         If (rptDicease.Items.Count = 0) Then
                             If Request("SinglePage") = "Y" Then
                                 RunScript("ShowSuccess();CloseWindow();")
