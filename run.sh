@@ -44,7 +44,7 @@ start)
     wait ;;
 test)
     dotnet build tests/Tests.vbproj -nologo -v q
-    mono "$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: //')xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" tests/bin/Tests.dll ;;
+    mono "$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: //')xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" tests/bin/Tests.dll -appdomains required ;;
 *)
     echo "usage: bash run.sh start|test" >&2; exit 2 ;;
 esac
