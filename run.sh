@@ -4,14 +4,13 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 ROOT=$PWD
-mkdir -p .run web/App_Data
+mkdir -p .run
 
-if ! command -v mono fastcgi-mono-server4 nginx x86_64-w64-mingw32-windres >/dev/null || ! ls /usr/lib/postgresql/*/bin/initdb >/dev/null 2>&1 \
-    || [ ! -f /usr/share/javascript/jquery/jquery.min.js ]; then
+PACKAGES="mono-runtime mono-fastcgi-server4 libmono-system-web-extensions4.0-cil libmono-system-data-datasetextensions4.0-cil
+    nginx-light postgresql binutils-mingw-w64-x86-64 libjs-jquery"
+if ! dpkg -s $PACKAGES >/dev/null 2>&1; then
     apt-get update
-    DEBIAN_FRONTEND=noninteractive apt-get install -y --no-install-recommends mono-runtime mono-fastcgi-server4 \
-        libmono-system-web-extensions4.0-cil libmono-system-data-datasetextensions4.0-cil nginx-light postgresql \
-        binutils-mingw-w64-x86-64 libjs-jquery
+    DEBIAN_FRONTEND=noninteractive apt-get install -y --no-install-recommends $PACKAGES
 fi
 
 dotnet build src/App.vbproj -nologo -v q
