@@ -12,6 +12,14 @@ Public Class PageJobTests
         Return String.Join(",", Text.RegularExpressions.Regex.Matches(page.Html, "id=""rptDicease_ctl\d+_lblDicease[^""]*"">([^<]*)<").Cast(Of Text.RegularExpressions.Match)().Select(Function(m) m.Groups(1).Value))
     End Function
 
+    ' The page of the patient's open visit with a new favourite disease ticked on it.
+    Private Function PageWithTicked(ByVal item As String, Optional ByVal query As String = Nothing) As PageClient
+        NewItem(item, doCode)
+        Dim page As New PageClient(If(query, OpenVisit(ptNo, doCode)), doCode)
+        page.Tick(item)
+        Return page
+    End Function
+
     <Fact>
     Public Sub J1_OpeningShowsTheSavedFamilyHistoryAndTheFavourites()
         Dim asthma As String = Unique("Asthma"), other As String = Unique("Other")
@@ -117,10 +125,7 @@ Public Class PageJobTests
 
     <Fact>
     Public Sub J5_ARowIsAddedOnlyWhenEveryRowHasARelation()
-        Dim item As String = Unique("Asthma")
-        NewItem(item, doCode)
-        Dim page As New PageClient(OpenVisit(ptNo, doCode), doCode)
-        page.Tick(item)
+        Dim page As PageClient = PageWithTicked(Unique("Asthma"))
         page.Click(page.Named("imgAdd")(0))
         Assert.Equal("0", page.Values("dpRelation"))
         page.Fields(page.Named("dpRelation")(0)) = "1"
@@ -130,10 +135,7 @@ Public Class PageJobTests
 
     <Fact>
     Public Sub J6_RemovingARowKeepsTheOthersRenumbered()
-        Dim item As String = Unique("Asthma")
-        NewItem(item, doCode)
-        Dim page As New PageClient(OpenVisit(ptNo, doCode), doCode)
-        page.Tick(item)
+        Dim page As PageClient = PageWithTicked(Unique("Asthma"))
         For row As Integer = 0 To 2
             page.Fields(page.Named("dpRelation")(row)) = row + 1
             page.Fields(page.Named("txtRemarks")(row)) = "r" & row + 1
@@ -149,9 +151,7 @@ Public Class PageJobTests
     <Fact>
     Public Sub J7_SaveChecksTheRowsThenCreatesAndUpdatesTheRecord()
         Dim item As String = Unique("Diabetes")
-        Dim slno As Integer = NewItem(item, doCode)
-        Dim page As New PageClient(OpenVisit(ptNo, doCode), doCode)
-        page.Tick(item)
+        Dim page As PageClient = PageWithTicked(item)
         page.Post("btSave")
         Assert.Contains("ShowError('Warning','Please Choose Relation ');", page.Html)
 
@@ -170,7 +170,7 @@ Public Class PageJobTests
         Assert.Contains("ShowSuccess();NextPage();", page.Html)
         Assert.Contains("$('#btSave').removeAttr('disabled');", page.Html)
         Assert.Equal("D Stroke", Exec("SELECT fathersLiveDiceaseStatus || ' ' || fathersDiceasedReason FROM family_history WHERE pt_no = @p0", ptNo))
-        Assert.Equal(slno & " 3 type 2 50 70 " + doCode + " V1 2026-12-15", Exec("SELECT string_agg(concat_ws(' ', edn_slno, re_code, remarks, diagnosis_age, death_age, do_code, visit_no, visit_date), ';') FROM family_disease_history WHERE pt_no = @p0", ptNo))
+        Assert.Equal(page.Checkbox(item)("value") + " 3 type 2 50 70 " + doCode + " V1 2026-12-15", Exec("SELECT string_agg(concat_ws(' ', edn_slno, re_code, remarks, diagnosis_age, death_age, do_code, visit_no, visit_date), ';') FROM family_disease_history WHERE pt_no = @p0", ptNo))
 
         page.Click(page.Named("imgRemove")(0))
         page.Post("btSave")
@@ -180,10 +180,7 @@ Public Class PageJobTests
 
     <Fact>
     Public Sub J7_SaveFailsOnABadVisitDateAndClosesASinglePage()
-        Dim item As String = Unique("Asthma")
-        NewItem(item, doCode)
-        Dim page As New PageClient(OpenVisit(ptNo, doCode, "&SinglePage=Y").Replace("15/12/2026", "2026-12-15"), doCode)
-        page.Tick(item)
+        Dim page As PageClient = PageWithTicked(Unique("Asthma"), OpenVisit(ptNo, doCode, "&SinglePage=Y").Replace("15/12/2026", "2026-12-15"))
         page.Fields(page.Named("dpRelation")(0)) = "1"
         page.Post("btSave")
         Assert.Contains("ShowError('Error','Failed to Save Family History.');", page.Html)
