@@ -14,10 +14,9 @@ if ! dpkg -s $PACKAGES >/dev/null 2>&1; then
 fi
 
 dotnet build src/App.vbproj -nologo -v q
-PIDS=()
 stop() {
     nginx -p "$ROOT/" -c "$ROOT/nginx.conf" -s stop 2>/dev/null || true
-    kill "${PIDS[@]}" 2>/dev/null || true
+    [ -n "${FASTCGI:-}" ] && kill "$FASTCGI" 2>/dev/null || true
     [ -n "${PGDATA:-}" ] && as_pg "$PGBIN/pg_ctl" -D "$PGDATA" -m fast stop >/dev/null || true
 }
 trap stop EXIT
@@ -33,7 +32,7 @@ psql -q -h 127.0.0.1 -p 55432 -U cas -d postgres -c "CREATE DATABASE cas"
 psql -q -h 127.0.0.1 -p 55432 -U cas -d cas -v ON_ERROR_STOP=1 -f src/schema.sql
 
 fastcgi-mono-server4 /applications=/:"$ROOT/web/" /socket=tcp:127.0.0.1:9086 >.run/fastcgi.log 2>&1 &
-PIDS+=($!)
+FASTCGI=$!
 nginx -p "$ROOT/" -c "$ROOT/nginx.conf"
 for i in $(seq 1 60); do curl -s -o /dev/null http://127.0.0.1:8086/SignIn.axd && break; sleep 1; done
 
