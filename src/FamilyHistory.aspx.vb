@@ -773,33 +773,6 @@ Public Class EMR_FamilyHistory
                 objFdh.PtNo = Request("PT_NO")
                 objFdh.UserCode = Session("UserCode")
 
-                If hidMode.Value = "" Then
-                    If objBLL.Create(objFdh) Then
-                        hidMode.Value = "Edit"
-                        If (rptDicease.Items.Count = 0) Then
-                            If Request("SinglePage") = "Y" Then
-                                RunScript("ShowSuccess();CloseWindow();")
-                            Else
-                                RunScript("ShowSuccess();NextPage();")
-                            End If
-                            Return
-                        End If
-                    End If
-                Else
-                    If objBLL.Save(objFdh) Then
-                        If (rptDicease.Items.Count = 0) Then
-                            If Request("SinglePage") = "Y" Then
-                                RunScript("ShowSuccess();CloseWindow();")
-                            Else
-                                RunScript("ShowSuccess();NextPage();")
-                            End If
-                            Return
-                        End If
-                    End If
-                End If
-
-
-
                 With rptDicease
                     If (.Items.Count > 0) Then
                         Dim gridchild As GridView
@@ -840,6 +813,31 @@ Public Class EMR_FamilyHistory
                     End If
 
                 End With
+
+                If hidMode.Value = "" Then
+                    If objBLL.Create(objFdh) Then
+                        hidMode.Value = "Edit"
+                        If (rptDicease.Items.Count = 0) Then
+                            If Request("SinglePage") = "Y" Then
+                                RunScript("ShowSuccess();CloseWindow();")
+                            Else
+                                RunScript("ShowSuccess();NextPage();")
+                            End If
+                            Return
+                        End If
+                    End If
+                Else
+                    If objBLL.Save(objFdh) Then
+                        If (rptDicease.Items.Count = 0) Then
+                            If Request("SinglePage") = "Y" Then
+                                RunScript("ShowSuccess();CloseWindow();")
+                            Else
+                                RunScript("ShowSuccess();NextPage();")
+                            End If
+                            Return
+                        End If
+                    End If
+                End If
 
                 If Not objGen.ConvertToDate(Request("VisitDate"), visitdate, "dd/MM/yyyy") Then Throw New Exception("Invalid Visit Date")
                 objopdto.DoctorCode = Request("DoCode")
