@@ -825,6 +825,8 @@ Public Class EMR_FamilyHistory
                             End If
                             Return
                         End If
+                    Else
+                        Throw New Exception("Failed to Create Family History")
                     End If
                 Else
                     If objBLL.Save(objFdh) Then
@@ -836,6 +838,8 @@ Public Class EMR_FamilyHistory
                             End If
                             Return
                         End If
+                    Else
+                        Throw New Exception("Failed to Save Family History")
                     End If
                 End If
 
