@@ -17,7 +17,7 @@ dotnet build src/App.vbproj -nologo -v q
 stop() {
     nginx -p "$ROOT/" -c "$ROOT/nginx.conf" -s stop 2>/dev/null || true
     [ -n "${FASTCGI:-}" ] && kill "$FASTCGI" 2>/dev/null || true
-    [ -n "${PGDATA:-}" ] && as_pg "$PGBIN/pg_ctl" -D "$PGDATA" -m fast stop >/dev/null || true
+    [ -n "${PGDATA:-}" ] && { as_pg "$PGBIN/pg_ctl" -D "$PGDATA" -m fast stop >/dev/null; rm -rf "$PGDATA"; } || true
 }
 trap stop EXIT
 
