@@ -183,7 +183,7 @@ Public Class EMR_FamilyHistory
         Dim objBLL As New EMRItemBLL
         Dim dt As New DataTable
         Try
-            dt = objBLL.GetEmrFavouriteItems(Val(3), Session("DoCode"), "", "")
+            dt = objBLL.GetEmrFavouriteItems(EMRItemDto.EMRItemType.FamilyHistory, Session("DoCode"), "", "")
             If dt.Rows.Count = 0 Then
                 lblFavMessage.InnerText = "No Items in your favourites. Shown all items."
                 dt = objBLL.GetEmrItems(EMRItemDto.EMRItemType.FamilyHistory, "", "", "")
