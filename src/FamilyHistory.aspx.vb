@@ -45,7 +45,6 @@ Public Class EMR_FamilyHistory
     Protected WithEvents FamilyHistory As System.Web.UI.HtmlControls.HtmlForm
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim objBLL As New FamilyHistoryBLL
         If (Not Page.IsPostBack) Then
             Dim objGen As New GenFunction()
             objGen.CheckSession()
@@ -240,7 +239,6 @@ Public Class EMR_FamilyHistory
         Dim childrow As DataRow
         Dim datatable As New DataTable()
         Dim dataset As New DataSet
-        Dim check As Boolean = False
         datatable.Columns.Add("Dicease")
         datatable.Columns.Add("ItemSlno")
         Try
