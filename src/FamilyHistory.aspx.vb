@@ -365,7 +365,7 @@ Public Class EMR_FamilyHistory
             rptDicease.DataBind()
 
             Dim dpRelation As New DropDownList
-            Dim value1 As String
+            Dim relation As String
             If rptDicease.Items.Count > 0 Then
 
                 For i As Integer = 0 To rptDicease.Items.Count - 1
@@ -383,14 +383,14 @@ Public Class EMR_FamilyHistory
                             For iGridRow As Integer = 0 To gv.Rows.Count - 1
 
                                 dpRelation = DirectCast(gv.Rows(iGridRow).FindControl("dpRelation"), DropDownList)
-                                value1 = dataset.Tables(i).Rows(iGridRow)("Relation") + ""
-                                If value1 = "Mother" Then
+                                relation = dataset.Tables(i).Rows(iGridRow)("Relation") + ""
+                                If relation = "Mother" Then
                                     dpRelation.SelectedIndex = 1
-                                ElseIf value1 = "Father" Then
+                                ElseIf relation = "Father" Then
                                     dpRelation.SelectedIndex = 2
-                                ElseIf value1 = "Brother" Then
+                                ElseIf relation = "Brother" Then
                                     dpRelation.SelectedIndex = 3
-                                ElseIf value1 = "Sister" Then
+                                ElseIf relation = "Sister" Then
                                     dpRelation.SelectedIndex = 4
                                 End If
 
@@ -517,7 +517,7 @@ Public Class EMR_FamilyHistory
             rptDicease.DataBind()
 
             Dim dpRelation As New DropDownList
-            Dim value1 As String
+            Dim relation As String
             If rptDicease.Items.Count > 0 Then
 
                 For i As Integer = 0 To rptDicease.Items.Count - 1
@@ -537,14 +537,14 @@ Public Class EMR_FamilyHistory
                             For iGridRow As Integer = 0 To gv.Rows.Count - 1
 
                                 dpRelation = DirectCast(gv.Rows(iGridRow).FindControl("dpRelation"), DropDownList)
-                                value1 = dataset.Tables(i).Rows(iGridRow)("Relation") + ""
-                                If value1 = "Mother" Then
+                                relation = dataset.Tables(i).Rows(iGridRow)("Relation") + ""
+                                If relation = "Mother" Then
                                     dpRelation.SelectedIndex = 1
-                                ElseIf value1 = "Father" Then
+                                ElseIf relation = "Father" Then
                                     dpRelation.SelectedIndex = 2
-                                ElseIf value1 = "Brother" Then
+                                ElseIf relation = "Brother" Then
                                     dpRelation.SelectedIndex = 3
-                                ElseIf value1 = "Sister" Then
+                                ElseIf relation = "Sister" Then
                                     dpRelation.SelectedIndex = 4
                                 End If
 
@@ -633,19 +633,19 @@ Public Class EMR_FamilyHistory
                 gridchild.DataBind()
 
                 Dim dpRelation As New DropDownList
-                Dim value1 As String
+                Dim relation As String
                 If gridchild.Rows.Count > 0 Then
                     For iGridRow As Integer = 0 To gridchild.Rows.Count - 1
 
                         dpRelation = DirectCast(gridchild.Rows(iGridRow).FindControl("dpRelation"), DropDownList)
-                        value1 = datatable2(iGridRow)("Relation") + ""
-                        If value1 = "Mother" Then
+                        relation = datatable2(iGridRow)("Relation") + ""
+                        If relation = "Mother" Then
                             dpRelation.SelectedIndex = 1
-                        ElseIf value1 = "Father" Then
+                        ElseIf relation = "Father" Then
                             dpRelation.SelectedIndex = 2
-                        ElseIf value1 = "Brother" Then
+                        ElseIf relation = "Brother" Then
                             dpRelation.SelectedIndex = 3
-                        ElseIf value1 = "Sister" Then
+                        ElseIf relation = "Sister" Then
                             dpRelation.SelectedIndex = 4
                         End If
 
@@ -698,19 +698,19 @@ Public Class EMR_FamilyHistory
                 gridchild.DataBind()
 
                 Dim dpRelation As New DropDownList
-                Dim value1 As String
+                Dim relation As String
                 If gridchild.Rows.Count > 0 Then
                     For iGridRow As Integer = 0 To gridchild.Rows.Count - 1
 
                         dpRelation = DirectCast(gridchild.Rows(iGridRow).FindControl("dpRelation"), DropDownList)
-                        value1 = datatable2(iGridRow)("Relation") + ""
-                        If value1 = "Mother" Then
+                        relation = datatable2(iGridRow)("Relation") + ""
+                        If relation = "Mother" Then
                             dpRelation.SelectedIndex = 1
-                        ElseIf value1 = "Father" Then
+                        ElseIf relation = "Father" Then
                             dpRelation.SelectedIndex = 2
-                        ElseIf value1 = "Brother" Then
+                        ElseIf relation = "Brother" Then
                             dpRelation.SelectedIndex = 3
-                        ElseIf value1 = "Sister" Then
+                        ElseIf relation = "Sister" Then
                             dpRelation.SelectedIndex = 4
                         End If
 
@@ -904,7 +904,7 @@ Public Class EMR_FamilyHistory
 
             Dim grdRelation As GridView
             Dim dpRelation As New DropDownList
-            Dim relationValue1 As Integer
+            Dim relationCode As Integer
 
             If rptDicease.Items.Count > 0 Then
 
@@ -923,14 +923,14 @@ Public Class EMR_FamilyHistory
                         For iGridRow As Integer = 0 To grdRelation.Rows.Count - 1
 
                             dpRelation = DirectCast(grdRelation.Rows(iGridRow).FindControl("dpRelation"), DropDownList)
-                            relationValue1 = dt.Rows(iGridRow)("RE_CODE")
-                            If relationValue1 = 1 Then
+                            relationCode = dt.Rows(iGridRow)("RE_CODE")
+                            If relationCode = 1 Then
                                 dpRelation.SelectedIndex = 1
-                            ElseIf relationValue1 = 2 Then
+                            ElseIf relationCode = 2 Then
                                 dpRelation.SelectedIndex = 2
-                            ElseIf relationValue1 = 3 Then
+                            ElseIf relationCode = 3 Then
                                 dpRelation.SelectedIndex = 3
-                            ElseIf relationValue1 = 4 Then
+                            ElseIf relationCode = 4 Then
                                 dpRelation.SelectedIndex = 4
                             End If
 
