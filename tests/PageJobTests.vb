@@ -21,7 +21,7 @@ Public Class PageJobTests
     End Function
 
     <Fact>
-    Public Sub J1_OpeningShowsTheSavedFamilyHistoryAndTheFavourites()
+    Public Sub OpeningShowsTheSavedFamilyHistoryAndTheFavourites()
         Dim asthma As String = Unique("Asthma"), other As String = Unique("Other")
         Dim item As Integer = NewItem(asthma, doCode)
         NewItem(other, doCode)
@@ -53,7 +53,7 @@ Public Class PageJobTests
     End Sub
 
     <Fact>
-    Public Sub J1_WithoutFavouritesTheChecklistFallsBackToAllItemsThenToNone()
+    Public Sub WithoutFavouritesTheChecklistFallsBackToAllItemsThenToNone()
         Dim item As String = Unique("Gout")
         NewItem(item)
         NewItem(Unique("NotFamily"), doCode, 2)
@@ -72,7 +72,7 @@ Public Class PageJobTests
     End Sub
 
     <Fact>
-    Public Sub J1_WithoutASessionTheBrowserIsSentToSignIn()
+    Public Sub WithoutASessionTheBrowserIsSentToSignIn()
         Dim request As HttpWebRequest = WebRequest.Create(PageClient.Site + "/EMR/FamilyHistory.aspx?PT_NO=P1")
         request.AllowAutoRedirect = False
         Using response As HttpWebResponse = request.GetResponse()
@@ -82,14 +82,14 @@ Public Class PageJobTests
     End Sub
 
     <Fact>
-    Public Sub J2_AClosedConsultationOpensReadOnly()
+    Public Sub AClosedConsultationOpensReadOnly()
         Exec("INSERT INTO op_consult VALUES ('V1', @p0, @p1, true)", ptNo, doCode)
         Dim page As New PageClient("PT_NO=" + ptNo + "&VisitNo=V1&DoCode=" + doCode, doCode)
         Assert.Contains("$('input, select,  textarea').attr('disabled','disabled');", page.Html)
     End Sub
 
     <Fact>
-    Public Sub J3_TickingAddsADiseaseWithABlankRowAndUntickingRemovesIt()
+    Public Sub TickingAddsADiseaseWithABlankRowAndUntickingRemovesIt()
         Dim first As String = Unique("A"), second As String = Unique("B")
         NewItem(first, doCode)
         NewItem(second, doCode)
@@ -109,7 +109,7 @@ Public Class PageJobTests
     End Sub
 
     <Fact>
-    Public Sub J4_SearchAddsTheDiseaseOnceAndTicksIt()
+    Public Sub SearchAddsTheDiseaseOnceAndTicksIt()
         Dim item As String = Unique("Migraine")
         Dim slno As Integer = NewItem(item, doCode)
         Dim page As New PageClient(OpenVisit(ptNo, doCode), doCode)
@@ -124,7 +124,7 @@ Public Class PageJobTests
     End Sub
 
     <Fact>
-    Public Sub J5_ARowIsAddedOnlyWhenEveryRowHasARelation()
+    Public Sub ARowIsAddedOnlyWhenEveryRowHasARelation()
         Dim page As PageClient = PageWithTicked(Unique("Asthma"))
         page.Click(page.Named("imgAdd")(0))
         Assert.Equal("0", page.Values("dpRelation"))
@@ -134,7 +134,7 @@ Public Class PageJobTests
     End Sub
 
     <Fact>
-    Public Sub J6_RemovingARowKeepsTheOthersRenumbered()
+    Public Sub RemovingARowKeepsTheOthersRenumbered()
         Dim page As PageClient = PageWithTicked(Unique("Asthma"))
         For row As Integer = 0 To 2
             page.Fields(page.Named("dpRelation")(row)) = row + 1
@@ -149,7 +149,7 @@ Public Class PageJobTests
     End Sub
 
     <Fact>
-    Public Sub J7_SaveChecksTheRowsThenCreatesAndUpdatesTheRecord()
+    Public Sub SaveChecksTheRowsThenCreatesAndUpdatesTheRecord()
         Dim item As String = Unique("Diabetes")
         Dim page As PageClient = PageWithTicked(item)
         page.Post("btSave")
@@ -179,7 +179,7 @@ Public Class PageJobTests
     End Sub
 
     <Fact>
-    Public Sub J7_SaveFailsOnABadVisitDateAndClosesASinglePage()
+    Public Sub SaveFailsOnABadVisitDateAndClosesASinglePage()
         Dim page As PageClient = PageWithTicked(Unique("Asthma"), OpenVisit(ptNo, doCode, "&SinglePage=Y").Replace("15/12/2026", "2026-12-15"))
         page.Fields(page.Named("dpRelation")(0)) = "1"
         page.Post("btSave")
@@ -191,7 +191,7 @@ Public Class PageJobTests
     End Sub
 
     <Fact>
-    Public Sub J8_DoneLoadsTheChecklistAgain()
+    Public Sub DoneLoadsTheChecklistAgain()
         Dim page As New PageClient(OpenVisit(ptNo, doCode), doCode)
         Dim item As String = Unique("Added since")
         NewItem(item, doCode)
