@@ -48,7 +48,7 @@ Public Class DomainRuleTests
         NewItem(own, doCode)
         NewItem(Unique("OtherType"), doCode, 2)
         NewItem(Unique("OtherDoctor"), Unique("D"))
-        Dim items As DataTable = New EMRItemBLL().GetEmrFavouriteItems(3, doCode, "", "")
+        Dim items As DataTable = New EMRItemBLL().GetEmrFavouriteItems(EMRItemDto.EMRItemType.FamilyHistory, doCode, "", "")
         Assert.Equal({own}, items.AsEnumerable().Select(Function(r) CStr(r("EDC_DESC"))))
     End Sub
 

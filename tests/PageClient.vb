@@ -3,6 +3,7 @@ Imports System.IO
 Imports System.Net
 Imports System.Text.RegularExpressions
 Imports Npgsql
+Imports Cylaza.Sysatro.CAS.Core
 
 ' Drives the running page as a browser does: signs in through the stand-in, opens the page, then
 ' posts its form back with the fields a browser would send (enabled ones, ticked boxes, chosen options).
@@ -108,7 +109,7 @@ Public Module Db
     End Function
 
     ' A new family-history item (or of another type), its description unique, with the doctor's favourite on it when one is named.
-    Public Function NewItem(ByVal description As String, Optional ByVal favouriteOf As String = Nothing, Optional ByVal itemType As Integer = 3) As Integer
+    Public Function NewItem(ByVal description As String, Optional ByVal favouriteOf As String = Nothing, Optional ByVal itemType As Integer = EMRItemDto.EMRItemType.FamilyHistory) As Integer
         Dim slno As Integer = Exec("INSERT INTO emr_item (edn_itemtype, edc_desc) VALUES (@p0, @p1) RETURNING edn_slno", itemType, description)
         If favouriteOf IsNot Nothing Then Exec("INSERT INTO emr_favourite VALUES (@p0, @p1)", favouriteOf, slno)
         Return slno
